@@ -67,7 +67,7 @@ Again:
         Dim f As StreamReader
         Dim strlen As Int16
         num = 1
-        f = New StreamReader(Application.StartupPath & "\gfiles\base.txt")
+        f = New StreamReader(Application.StartupPath & "/gfiles/base.txt")
         tempch = ""
         Do
             tempch = f.ReadLine
@@ -97,7 +97,7 @@ Again:
         imgfon.Top = 53
         imgfon.Width = 150
         imgfon.Height = 199
-        imgfon.BackgroundImage = Image.FromFile(Application.StartupPath & "\gfiles\fon\" & num2 & ".jpg")
+        imgfon.BackgroundImage = Image.FromFile(Application.StartupPath & "/gfiles/fon/" & num2 & ".jpg")
         AddHandler imgfon.Paint, AddressOf imgfon_Paint
         AddHandler imgfon.MouseClick, AddressOf imgfon_MouseClick
         Me.Controls.Add(imgfon)
@@ -191,7 +191,7 @@ Again:
                         .Location = New Point(Int(i / 2) * 54 + 200, (i * 48) - 96 + 60)
 
                     End If
-                    .Image = Image.FromFile(Application.StartupPath & "\gfiles\flags\" & ota(i) & ".png")
+                    .Image = Image.FromFile(Application.StartupPath & "/gfiles/flags/" & ota(i) & ".png")
                 End With
                 AddHandler img(i).Click, AddressOf imgClick
                 Me.Controls.Add(img(i))
@@ -201,7 +201,7 @@ Again:
             img(0) = New PictureBox
             ' i is 0 in this branch, so the single flag of an answered row sits at (225, 80).
             img(0).Location = New Point(Int(i / 2) * 54 + 225, (i * 48) + 80)
-            img(0).Image = Image.FromFile(Application.StartupPath & "\gfiles\flags\" & zadans(ix, 2) & ".png")
+            img(0).Image = Image.FromFile(Application.StartupPath & "/gfiles/flags/" & zadans(ix, 2) & ".png")
             Me.Controls.Add(img(0))
             perone = True
         End If
@@ -212,7 +212,7 @@ Again:
     End Sub
 
     Private Sub frmgeovict_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackgroundImage = Image.FromFile(Application.StartupPath & "\gfiles\fon\main.gif")
+        Me.BackgroundImage = Image.FromFile(Application.StartupPath & "/gfiles/fon/main.gif")
         Dim toolTip1 As New ToolTip()
 
         ' Подсказки
