@@ -39,6 +39,13 @@ Public Class frmgeovict
         Dim i As Int16, s As Int16, temp As Int32
         Randomize()
         Me.Controls.Remove(imgfon)
+        ' Flags still shown from an open task go with the old quiz.
+        If cur Then
+            For i = 0 To 3
+                Me.Controls.Remove(img(i)) : img(i).Image.Dispose() : img(i).Dispose()
+            Next
+            cur = False
+        End If
         answered = 0
         tanswered = 0
         ' 100 (and 200 later) lies outside rows 0 to 9, so no row is highlighted.
@@ -118,7 +125,7 @@ Again:
         Me.Refresh()
         System.Threading.Thread.Sleep(700)
         For t = 0 To 3
-            Me.Controls.Remove(img(t))
+            Me.Controls.Remove(img(t)) : img(t).Image.Dispose() : img(t).Dispose()
         Next
         cur = False
         If answered = 10 Then
@@ -148,9 +155,9 @@ Again:
         Dim ix As Integer
         Dim tempch As Int16
         Dim ota(4) As Int16
-        ' cur stays set while the four flags are shown, and imgClick clears it.
+        ' cur stays set while the four flags are shown, and imgClick or a new start clears it.
         If cur Then Exit Sub 'if a task is currently in progress
-        If perone Then Me.Controls.Remove(img(0)) : perone = False
+        If perone Then Me.Controls.Remove(img(0)) : img(0).Image.Dispose() : img(0).Dispose() : perone = False
         Label2.Left = 225
         ' List rows are 20 px tall, so y 0 to 199 gives rows 0 to 9.
         ix = e.Y \ 20
@@ -238,6 +245,7 @@ Again:
             If i = curlab Then e.Graphics.FillRectangle(infinbr, New Drawing.Rectangle(0, i * 20, 150, 19)) : e.Graphics.DrawString(zadans(i, 0), fnt, freebr2, 0, (i * 20) + 2)
             If zadans(i, 3) = "n" Then e.Graphics.FillRectangle(usedbr, New Drawing.Rectangle(0, i * 20, 150, 19)) : e.Graphics.DrawString(zadans(i, 0), fnt, infinbr2, 0, (i * 20) + 2)
         Next
+        ybr.Dispose() : freebr.Dispose() : freebr2.Dispose() : infinbr.Dispose() : infinbr2.Dispose() : usedbr.Dispose() : fnt.Dispose()
 
     End Sub
 End Class

@@ -111,6 +111,17 @@ Public Class FrmgeovictTests
     End Sub
 
     <Fact>
+    Public Sub StartWhileFlagsAreShownClearsThemForTheNewQuiz()
+        form.Button1.PerformClick()
+        ClickRow(0)
+        form.Button1.PerformClick()
+        Assert.Empty(Flags())
+        ClickRow(0)
+        Assert.Equal(4, Flags().Length)
+        Assert.Equal(Zadans()(0, 1), form.Label2.Text)
+    End Sub
+
+    <Fact>
     Public Sub TenRightAnswersGiveFiveAndStopTheTicker()
         form.Button1.PerformClick()
         For row = 0 To 9
