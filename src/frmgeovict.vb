@@ -72,7 +72,6 @@ Again:
         Dim num As Int16
         Dim tempch As String
         Dim f As StreamReader
-        Dim strlen As Int16
         num = 1
         f = New StreamReader(Application.StartupPath & "/gfiles/base.txt")
         tempch = ""
@@ -153,7 +152,6 @@ Again:
     Private Sub imgfon_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim i As Int16, s As Int16
         Dim ix As Integer
-        Dim tempch As Int16
         Dim ota(4) As Int16
         ' cur stays set while the four flags are shown, and imgClick or a new start clears it.
         If cur Then Exit Sub 'if a task is currently in progress
