@@ -144,8 +144,8 @@ Again:
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' The label moves 1 px every 20 ms and restarts at x 100 once it is fully off the left
         ' edge.
-        Label2.Left = Val(Label2.Left) - 1
-        If Val(Label2.Right) < 0 Then Label2.Left = 100
+        Label2.Left = Label2.Left - 1
+        If Label2.Right < 0 Then Label2.Left = 100
     End Sub
 
 
